@@ -94,8 +94,8 @@ Namespace MicroFour.StrataFrame.Business
 
         ''' <summary>The broken rules of a field, one a line, or an empty string.</summary>
         Friend Function BrokenRule(ByVal field As String) As String
-            Dim text As String = ""
-            _BrokenRules.TryGetValue(field, text)
+            Dim text As String = Nothing
+            If Not _BrokenRules.TryGetValue(field, text) Then Return ""
             Return text
         End Function
 
