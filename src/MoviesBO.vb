@@ -457,15 +457,14 @@ Public Class MoviesBO
     End Sub
 
     ''' <summary>
-    ''' Returns one more than the highest stored key, so keys 1, 2, 7 give 8, and an empty table
-    ''' gives 1. Two callers reading the same maximum before either saves get the same number.
+    ''' Returns one more than the highest key, stored or held by a row added and not yet saved,
+    ''' so keys 1, 2, 7 give 8, and an empty table gives 1. Two programs reading the same maximum
+    ''' before either saves still get the same number.
     ''' </summary>
     Public Function GetNextPK() As Integer
         Dim cmd As New System.Data.OleDb.OleDbCommand
         Dim intNext As Integer = 0
         Dim result As Object
-        ' The key comes from the stored rows only, so a new key ignores unsaved rows held in
-        ' memory.
         cmd.CommandText = "SELECT MAX(mv_pk) FROM movies"
         result = Me.ExecuteScalar(cmd)
         ' MAX over no rows comes back as DBNull, and the scalar call may return Nothing, so
@@ -475,6 +474,10 @@ Public Class MoviesBO
             ' range.
             intNext = CInt(result)
         End If
+        ' Rows added before a save hold keys past the stored maximum, so the new key goes past them.
+        For Each row As System.Data.DataRow In Me.CurrentDataTable.Rows
+            If row.RowState = System.Data.DataRowState.Added Then intNext = Math.Max(intNext, CInt(row("mv_pk")))
+        Next
         Return intNext + 1
     End Function
 #End Region

@@ -67,14 +67,19 @@ Public Class FormJobsTests
     End Sub
 
     <Fact>
-    Public Sub NewMovieIsAppendedWithTheNextKey()
+    Public Sub NewMoviesAreAppendedWithTheNextKeys()
         Dim form As Form1 = Open()
         Click(form, "New")
         Type(form, "Heat", 170, "1995")
+        Click(form, "New")
+        Type(form, "Ronin", 122, "1998")
         Click(form, "Save")
 
         form = Open()
         Click(form, "Last")
+        Assert.Equal("Ronin|122|1998", Shown(form))
+        Assert.Equal(11, CType(form.PrimaryBusinessObject, MoviesBO).mv_pk)
+        Click(form, "Previous")
         Assert.Equal("Heat|170|1995", Shown(form))
         Assert.Equal(10, CType(form.PrimaryBusinessObject, MoviesBO).mv_pk)
     End Sub

@@ -78,6 +78,13 @@ Namespace MicroFour.StrataFrame.Business
             End Get
         End Property
 
+        ''' <summary>The rows held in memory, saved and unsaved.</summary>
+        Public ReadOnly Property CurrentDataTable() As DataTable
+            Get
+                Return _Table
+            End Get
+        End Property
+
         ''' <summary>True after Add or Edit, until Save or Undo.</summary>
         Public ReadOnly Property IsEditing As Boolean
 
