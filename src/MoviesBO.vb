@@ -351,10 +351,10 @@ Public Class MoviesBO
         _FieldLengths.Add("mv_year", 10)
 
         _FieldNativeDbTypes = New System.Collections.Generic.Dictionary(Of String, Integer)(4)
-        _FieldNativeDbTypes.Add("mv_pk", 3)
-        _FieldNativeDbTypes.Add("mv_title", 201)
-        _FieldNativeDbTypes.Add("mv_length", 3)
-        _FieldNativeDbTypes.Add("mv_year", 201)
+        _FieldNativeDbTypes.Add("mv_pk", System.Data.OleDb.OleDbType.Integer)
+        _FieldNativeDbTypes.Add("mv_title", System.Data.OleDb.OleDbType.LongVarChar)
+        _FieldNativeDbTypes.Add("mv_length", System.Data.OleDb.OleDbType.Integer)
+        _FieldNativeDbTypes.Add("mv_year", System.Data.OleDb.OleDbType.LongVarChar)
 
         ' No field gets a permission key, so the dictionary stays empty.
         _FieldPermissionKeys = New System.Collections.Generic.Dictionary(Of String, String)(4)
